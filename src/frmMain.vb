@@ -42,6 +42,7 @@ Public Class frmMain
             If System.IO.File.Exists(APP_ROOT_PATH) Then
                 MessageBox.Show(APP_ROOT_PATH & "という名前のファイルがあります", "フォルダ作成不能", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Application.Exit()
+                Exit Sub
             End If
             If Not System.IO.Directory.Exists(APP_ROOT_PATH) Then
                 Try
@@ -49,6 +50,7 @@ Public Class frmMain
                 Catch ex As Exception
                     MessageBox.Show(APP_ROOT_PATH & "を作成できませんでした", "フォルダ作成不能", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     Application.Exit()
+                    Exit Sub
                 End Try
             End If
 
@@ -106,7 +108,7 @@ Public Class frmMain
         setRegData("Memo_Width", lvwDoingLog.Columns(2).Width)
 
         'DBclose
-        cn.Close()
+        If cn IsNot Nothing Then cn.Close()
     End Sub
     ''' <summary>
     ''' Current values are passed as defaults, so a missing stored value keeps the designer layout.
