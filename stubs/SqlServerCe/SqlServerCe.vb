@@ -22,7 +22,7 @@ Namespace System.Data.SqlServerCe
     End Module
 
     Public Class SqlCeConnection
-        Friend ReadOnly Path As String
+        Private ReadOnly Path As String
         Friend ReadOnly Connection As SqliteConnection
 
         Public Sub New(ByVal connectionString As String)
