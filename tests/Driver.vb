@@ -87,7 +87,7 @@ Friend Module Driver
         Dim reader = Execute(folder, "SELECT * FROM DoingLogs ORDER BY DateTime").ExecuteReader()
         Rows = New List(Of String)
         Do While reader.Read
-            Rows.Add(DateTime.Parse(reader("DateTime")).ToString("yy/MM/dd HH:mm:ss") & "|" & reader("Doing").ToString & "|" & reader("Memo").ToString)
+            Rows.Add(Stamp(DateTime.Parse(reader("DateTime"))) & "|" & reader("Doing").ToString & "|" & reader("Memo").ToString)
         Loop
     End Function
 
