@@ -54,8 +54,9 @@ Public Class frmMain
                 End Try
             End If
 
-            ' Any SqlCeException on opening is taken to mean the database file does not exist, and
-            ' a new one is created with its table.
+            ' A SqlCeException on opening means, when the database file does not exist, that a new
+            ' one is to be created with its table; a file that is there but cannot be opened is
+            ' reported and the program ends.
             Try
                 'DB接続・コマンド作成
                 cn = New SqlCeConnection("Data Source = " & APP_ROOT_PATH & "\DoingLog.sdf")
@@ -63,6 +64,11 @@ Public Class frmMain
                 cmd = New SqlCeCommand("", cn)
                 cmd.CommandType = CommandType.Text
             Catch connerror As SqlCeException
+                If System.IO.File.Exists(APP_ROOT_PATH & "\DoingLog.sdf") Then
+                    MessageBox.Show(APP_ROOT_PATH & "\DoingLog.sdf" & "を開けませんでした", "DB接続不能", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    Application.Exit()
+                    Exit Sub
+                End If
                 'DB初期定義
                 Dim sqlce = New SqlCeEngine("Data Source = " & APP_ROOT_PATH & "\DoingLog.sdf")
                 sqlce.CreateDatabase()

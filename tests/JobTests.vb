@@ -58,12 +58,22 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub APlainFileInPlaceOfTheDataFolderIsReportedAndTheProgramEnds()
+    Public Sub AFolderOrDatabaseThatCannotBeUsedIsReportedAndTheProgramEnds()
         File.WriteAllText(Folder, "")
         Form = Start()
         WaitFor(Function() Form.IsDisposed)
         Assert.Equal({"フォルダ作成不能"}, Shown)
         Assert.True(File.Exists(Folder))
+        Finish(Form)
+
+        ' A database file that is there but is not a database is kept, not created anew.
+        Dim other = NewDataFolder()
+        Directory.CreateDirectory(other)
+        File.WriteAllText(other & "/DoingLog.sdf", "not a database")
+        Form = Start()
+        WaitFor(Function() Form.IsDisposed)
+        Assert.Equal({"DB接続不能"}, Shown)
+        Assert.Equal("not a database", File.ReadAllText(other & "/DoingLog.sdf"))
     End Sub
 
     <Fact>

@@ -34,7 +34,12 @@ Namespace System.Data.SqlServerCe
             If Not IO.File.Exists(Path) Then
                 Throw New SqlCeException("The database file cannot be found: " & Path)
             End If
-            Connection.Open()
+            Try
+                Connection.Open()
+            Catch ex As SqliteException
+                ' A file that is not a database is refused on opening, as SQL Server Compact does.
+                Throw New SqlCeException(ex.Message)
+            End Try
         End Sub
 
         Public Sub Close()
