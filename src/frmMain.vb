@@ -291,10 +291,10 @@ E:
 #End Region
 
 #Region "MenuEvent"
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
+    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         Me.Close()
     End Sub
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTxtout.Click
+    Private Sub mnuTxtout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTxtout.Click
 
         sql = "SELECT * FROM DoingLogs ORDER BY DateTime"
         cmd.CommandText = sql
@@ -317,7 +317,7 @@ E:
         reader.Close()
 
     End Sub
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
+    Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         If lvwDoingLog.SelectedIndices.Count = 1 Then
             If MessageBox.Show(lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).Text & " の" & Chr(13) & Chr(10) & _
                                """" & lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(1).Text & """ を" & Chr(13) & Chr(10) & _
@@ -367,10 +367,10 @@ E:
             txtNewDoing.Text = "新規内容を入力"
         End If
     End Sub
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewReg.Click
+    Private Sub mnuNewReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewReg.Click
         ResistLog()
     End Sub
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUpdate.Click
+    Private Sub mnuUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUpdate.Click
         If lvwDoingLog.SelectedIndices.Count > 1 Then
             If MessageBox.Show("選択された複数の内容を訂正してよろしいですか?", _
                                "訂正確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = DialogResult.Cancel Then
@@ -431,7 +431,7 @@ E:
     Private Sub btnNewReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewReg.Click
         ResistLog()
     End Sub
-    Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCompact.Click
+    Private Sub mnuCompact_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCompact.Click
         CompactDataBase()
     End Sub
     ''' <summary>
