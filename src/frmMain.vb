@@ -221,7 +221,7 @@ Public Class frmMain
         cmbDoing.EndUpdate()
     End Sub
 
-    Private Sub ResistLog()
+    Private Sub RegisterLog()
         Dim doing As String
         If cmbDoing.SelectedIndex = 0 Then
             doing = txtNewDoing.Text
@@ -368,7 +368,7 @@ E:
         End If
     End Sub
     Private Sub mnuNewReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewReg.Click
-        ResistLog()
+        RegisterLog()
     End Sub
     Private Sub mnuUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUpdate.Click
         If lvwDoingLog.SelectedIndices.Count > 1 Then
@@ -429,7 +429,7 @@ E:
         End If
     End Sub
     Private Sub btnNewReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewReg.Click
-        ResistLog()
+        RegisterLog()
     End Sub
     Private Sub mnuCompact_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCompact.Click
         CompactDataBase()
