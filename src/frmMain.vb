@@ -159,10 +159,10 @@ Public Class frmMain
                 sw.WriteLine("日付" & Chr(9) & "内容" & Chr(9) & "メモ")
             End If
             'データをtxtに出力
-            Dim DoingLog_archive As Integer = 0
+            Dim archivecnt As Integer = 0
             Do
                 sw.WriteLine(DateTime.Parse(reader("DateTime")).ToString("yy/MM/dd HH:mm:ss") & Chr(9) & reader("Doing").ToString & Chr(9) & reader("Memo").ToString)
-                DoingLog_archive += 1
+                archivecnt += 1
             Loop While reader.Read
             sw.Close()
 
@@ -175,7 +175,7 @@ Public Class frmMain
             ' the old command after this call.
             CompactDataBase()
             MessageBox.Show(APP_ROOT_PATH & "\DoingLog_archive.txt に" & Chr(13) & Chr(10) & _
-                            DoingLog_archive.ToString & "件のログを移行しました", "過去ログアーカイブ", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+                            archivecnt.ToString & "件のログを移行しました", "過去ログアーカイブ", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
         End If
         reader.Close()
     End Sub
@@ -304,13 +304,13 @@ E:
             ' appended to.
             Dim sw As System.IO.StreamWriter = New System.IO.StreamWriter(APP_ROOT_PATH & "\DoingLog.txt", False, System.Text.Encoding.GetEncoding("Shift-JIS"))
             sw.WriteLine("日付" & Chr(9) & "内容" & Chr(9) & "メモ")
-            Dim DoingLogretu As Integer = 0
+            Dim txtoutcnt As Integer = 0
             Do
                 sw.WriteLine(DateTime.Parse(reader("DateTime")).ToString("yy/MM/dd HH:mm:ss") & Chr(9) & reader("Doing").ToString & Chr(9) & reader("Memo").ToString)
-                DoingLogretu += 1
+                txtoutcnt += 1
             Loop While reader.Read
             sw.Close()
-            MessageBox.Show(APP_ROOT_PATH & "\DoingLog.txt に" & Chr(13) & Chr(10) & DoingLogretu.ToString & "件のログを出力しました", "テキスト出力", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+            MessageBox.Show(APP_ROOT_PATH & "\DoingLog.txt に" & Chr(13) & Chr(10) & txtoutcnt.ToString & "件のログを出力しました", "テキスト出力", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
         Else
             MessageBox.Show("出力すべきログがありません", "テキスト出力", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
         End If
