@@ -46,8 +46,8 @@ Public Class frmAbout
         Me.Width = frmMain.Width
         Me.Height = frmMain.Height
 
-        lblProductName.Text = "DoingLog version 1.2.0.0"
-        lblCompany.Text = "2007  melsatec-soft"
+        lblProductName.Text = ABOUT_PRODUCTNAME
+        lblCompany.Text = ABOUT_COMPANY
 
         firstrun = True
     End Sub

@@ -37,7 +37,7 @@ Public Class frmMain
             firstrun = False
 
             'ルートパスの設定
-            APP_ROOT_PATH = getRegData("Path", System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & "\DoingLog"
+            APP_ROOT_PATH = getRegData(REG_ENTRY_PATH, System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & APP_SUBFOLDERNAME
             ' A plain file with the folder's name would block creating the folder.
             If System.IO.File.Exists(APP_ROOT_PATH) Then
                 MessageBox.Show(APP_ROOT_PATH & "という名前のファイルがあります", "フォルダ作成不能", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -59,22 +59,22 @@ Public Class frmMain
             ' reported and the program ends.
             Try
                 'DB接続・コマンド作成
-                cn = New SqlCeConnection("Data Source = " & APP_ROOT_PATH & "\DoingLog.sdf")
+                cn = New SqlCeConnection("Data Source = " & APP_ROOT_PATH & DBFILENAME)
                 cn.Open()
                 cmd = New SqlCeCommand("", cn)
                 cmd.CommandType = CommandType.Text
             Catch connerror As SqlCeException
-                If System.IO.File.Exists(APP_ROOT_PATH & "\DoingLog.sdf") Then
-                    MessageBox.Show(APP_ROOT_PATH & "\DoingLog.sdf" & "を開けませんでした", "DB接続不能", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                If System.IO.File.Exists(APP_ROOT_PATH & DBFILENAME) Then
+                    MessageBox.Show(APP_ROOT_PATH & DBFILENAME & "を開けませんでした", "DB接続不能", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     Application.Exit()
                     Exit Sub
                 End If
                 'DB初期定義
-                Dim sqlce = New SqlCeEngine("Data Source = " & APP_ROOT_PATH & "\DoingLog.sdf")
+                Dim sqlce = New SqlCeEngine("Data Source = " & APP_ROOT_PATH & DBFILENAME)
                 sqlce.CreateDatabase()
                 sqlce.Dispose()
                 'DB接続・コマンド作成
-                cn = New SqlCeConnection("Data Source = " & APP_ROOT_PATH & "\DoingLog.sdf")
+                cn = New SqlCeConnection("Data Source = " & APP_ROOT_PATH & DBFILENAME)
                 cn.Open()
                 cmd = New SqlCeCommand("", cn)
                 cmd.CommandType = CommandType.Text
@@ -82,7 +82,7 @@ Public Class frmMain
                 sql = "CREATE TABLE DoingLogs (DateTime datetime Primary Key NOT NULL, Doing nvarchar(40) NOT NULL, Memo nvarchar(80))"
                 cmd.CommandText = sql
                 cmd.ExecuteNonQuery()
-                MessageBox.Show("新規DB" & Chr(13) & Chr(10) & APP_ROOT_PATH & "\DoingLog.sdf" & Chr(13) & Chr(10) & "を作成しました", "新規DB作成", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+                MessageBox.Show("新規DB" & Chr(13) & Chr(10) & APP_ROOT_PATH & DBFILENAME & Chr(13) & Chr(10) & "を作成しました", "新規DB作成", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                 Me.Refresh()
             End Try
 
@@ -104,14 +104,14 @@ Public Class frmMain
     End Sub
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'ウィンドウの位置を記録
-        setRegData("Top", Me.Top)
-        setRegData("Left", Me.Left)
-        setRegData("Width", Me.Width)
-        setRegData("Height", Me.Height)
+        setRegData(REG_ENTRY_TOP, Me.Top)
+        setRegData(REG_ENTRY_LEFT, Me.Left)
+        setRegData(REG_ENTRY_WIDTH, Me.Width)
+        setRegData(REG_ENTRY_HEIGHT, Me.Height)
         'カラム幅情報記録
-        setRegData("DateTime_Width", lvwDoingLog.Columns(0).Width)
-        setRegData("Doing_Width", lvwDoingLog.Columns(1).Width)
-        setRegData("Memo_Width", lvwDoingLog.Columns(2).Width)
+        setRegData(REG_ENTRY_DATETIME_WIDTH, lvwDoingLog.Columns(0).Width)
+        setRegData(REG_ENTRY_DOING_WIDTH, lvwDoingLog.Columns(1).Width)
+        setRegData(REG_ENTRY_MEMO_WIDTH, lvwDoingLog.Columns(2).Width)
 
         'DBclose
         If cn IsNot Nothing Then cn.Close()
@@ -124,14 +124,14 @@ Public Class frmMain
         refreshLblDateTime()
 
         'ウィンドウの位置を復元
-        Top = getRegData("Top", Top)
-        Left = getRegData("Left", Left)
-        Width = getRegData("Width", Width)
-        Height = getRegData("Height", Height)
+        Top = getRegData(REG_ENTRY_TOP, Top)
+        Left = getRegData(REG_ENTRY_LEFT, Left)
+        Width = getRegData(REG_ENTRY_WIDTH, Width)
+        Height = getRegData(REG_ENTRY_HEIGHT, Height)
         'カラム幅情報復旧
-        lvwDoingLog.Columns(0).Width = getRegData("DateTime_Width", lvwDoingLog.Columns(0).Width)
-        lvwDoingLog.Columns(1).Width = getRegData("Doing_Width", lvwDoingLog.Columns(1).Width)
-        lvwDoingLog.Columns(2).Width = getRegData("Memo_Width", lvwDoingLog.Columns(2).Width)
+        lvwDoingLog.Columns(0).Width = getRegData(REG_ENTRY_DATETIME_WIDTH, lvwDoingLog.Columns(0).Width)
+        lvwDoingLog.Columns(1).Width = getRegData(REG_ENTRY_DOING_WIDTH, lvwDoingLog.Columns(1).Width)
+        lvwDoingLog.Columns(2).Width = getRegData(REG_ENTRY_MEMO_WIDTH, lvwDoingLog.Columns(2).Width)
 
         firstrun = True
     End Sub
@@ -153,8 +153,8 @@ Public Class frmMain
         ' message happens.
         If reader.Read Then
             'ファイル存在チェック
-            Dim fileexist = System.IO.File.Exists(APP_ROOT_PATH & "\DoingLog_archive.txt")
-            sw = New System.IO.StreamWriter(APP_ROOT_PATH & "\DoingLog_archive.txt", True, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            Dim fileexist = System.IO.File.Exists(APP_ROOT_PATH & ARCFILENAME)
+            sw = New System.IO.StreamWriter(APP_ROOT_PATH & ARCFILENAME, True, System.Text.Encoding.GetEncoding("Shift-JIS"))
             If fileexist = False Then
                 sw.WriteLine("日付" & Chr(9) & "内容" & Chr(9) & "メモ")
             End If
@@ -174,7 +174,7 @@ Public Class frmMain
             ' CompactDataBase closes this connection and replaces cn and cmd, so nothing may use
             ' the old command after this call.
             CompactDataBase()
-            MessageBox.Show(APP_ROOT_PATH & "\DoingLog_archive.txt に" & Chr(13) & Chr(10) & _
+            MessageBox.Show(APP_ROOT_PATH & ARCFILENAME & " に" & Chr(13) & Chr(10) & _
                             archivecnt.ToString & "件のログを移行しました", "過去ログアーカイブ", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
         End If
         reader.Close()
@@ -229,7 +229,7 @@ Public Class frmMain
             doing = cmbDoing.Text
         End If
         ' Also rejects the placeholder text the disabled box shows.
-        If doing = "" Or doing = "新規内容を入力" Then
+        If doing = "" Or doing = NEW_TXTDOING_STR Then
             MessageBox.Show("内容が入力されていません", "内容未入力", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
@@ -302,7 +302,7 @@ E:
         If reader.Read Then
             ' The export file is rewritten in full each time, unlike the archive, which is
             ' appended to.
-            Dim sw As System.IO.StreamWriter = New System.IO.StreamWriter(APP_ROOT_PATH & "\DoingLog.txt", False, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            Dim sw As System.IO.StreamWriter = New System.IO.StreamWriter(APP_ROOT_PATH & TXTFILENAME, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
             sw.WriteLine("日付" & Chr(9) & "内容" & Chr(9) & "メモ")
             Dim txtoutcnt As Integer = 0
             Do
@@ -310,7 +310,7 @@ E:
                 txtoutcnt += 1
             Loop While reader.Read
             sw.Close()
-            MessageBox.Show(APP_ROOT_PATH & "\DoingLog.txt に" & Chr(13) & Chr(10) & txtoutcnt.ToString & "件のログを出力しました", "テキスト出力", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+            MessageBox.Show(APP_ROOT_PATH & TXTFILENAME & " に" & Chr(13) & Chr(10) & txtoutcnt.ToString & "件のログを出力しました", "テキスト出力", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
         Else
             MessageBox.Show("出力すべきログがありません", "テキスト出力", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
         End If
@@ -364,7 +364,7 @@ E:
         Else
             tmpDoing = cmbDoing.Text
             txtNewDoing.Enabled = False
-            txtNewDoing.Text = "新規内容を入力"
+            txtNewDoing.Text = NEW_TXTDOING_STR
         End If
     End Sub
     Private Sub mnuNewReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewReg.Click
@@ -444,8 +444,8 @@ E:
         cn.Close()
         Dim tmpfilename As String
         Dim std As String
-        std = APP_ROOT_PATH & "\DoingLog.sdf"
-        tmpfilename = APP_ROOT_PATH & "\DoingLog.sdf.tmp"
+        std = APP_ROOT_PATH & DBFILENAME
+        tmpfilename = APP_ROOT_PATH & DBFILENAME & ".tmp"
         Dim sqlce = New SqlCeEngine("Data Source = " & std)
         'DB最適化
         sqlce.Compact("Data Source = " & tmpfilename)
