@@ -109,9 +109,9 @@ Public Class frmMain
         setRegData(REG_ENTRY_WIDTH, Me.Width)
         setRegData(REG_ENTRY_HEIGHT, Me.Height)
         'カラム幅情報記録
-        setRegData(REG_ENTRY_DATETIME_WIDTH, lvwDoingLog.Columns(0).Width)
-        setRegData(REG_ENTRY_DOING_WIDTH, lvwDoingLog.Columns(1).Width)
-        setRegData(REG_ENTRY_MEMO_WIDTH, lvwDoingLog.Columns(2).Width)
+        setRegData(REG_ENTRY_DATETIME_WIDTH, lvwDoingLog.Columns(COLUMN_DATETIME).Width)
+        setRegData(REG_ENTRY_DOING_WIDTH, lvwDoingLog.Columns(COLUMN_DOING).Width)
+        setRegData(REG_ENTRY_MEMO_WIDTH, lvwDoingLog.Columns(COLUMN_MEMO).Width)
 
         'DBclose
         If cn IsNot Nothing Then cn.Close()
@@ -129,9 +129,9 @@ Public Class frmMain
         Width = getRegData(REG_ENTRY_WIDTH, Width)
         Height = getRegData(REG_ENTRY_HEIGHT, Height)
         'カラム幅情報復旧
-        lvwDoingLog.Columns(0).Width = getRegData(REG_ENTRY_DATETIME_WIDTH, lvwDoingLog.Columns(0).Width)
-        lvwDoingLog.Columns(1).Width = getRegData(REG_ENTRY_DOING_WIDTH, lvwDoingLog.Columns(1).Width)
-        lvwDoingLog.Columns(2).Width = getRegData(REG_ENTRY_MEMO_WIDTH, lvwDoingLog.Columns(2).Width)
+        lvwDoingLog.Columns(COLUMN_DATETIME).Width = getRegData(REG_ENTRY_DATETIME_WIDTH, lvwDoingLog.Columns(COLUMN_DATETIME).Width)
+        lvwDoingLog.Columns(COLUMN_DOING).Width = getRegData(REG_ENTRY_DOING_WIDTH, lvwDoingLog.Columns(COLUMN_DOING).Width)
+        lvwDoingLog.Columns(COLUMN_MEMO).Width = getRegData(REG_ENTRY_MEMO_WIDTH, lvwDoingLog.Columns(COLUMN_MEMO).Width)
 
         firstrun = True
     End Sub
@@ -320,7 +320,7 @@ E:
     Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         If lvwDoingLog.SelectedIndices.Count = 1 Then
             If MessageBox.Show(lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).Text & " の" & Chr(13) & Chr(10) & _
-                               """" & lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(1).Text & """ を" & Chr(13) & Chr(10) & _
+                               """" & lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(COLUMN_DOING).Text & """ を" & Chr(13) & Chr(10) & _
                                "削除してよろしいですか?", _
                                "削除確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Cancel Then
                 Exit Sub
@@ -388,15 +388,15 @@ E:
                 sql &= "Doing = @Doing, " & _
                         "Memo = @Memo "
                 cmd.Parameters.AddWithValue("@Doing", txtNewDoing.Text)
-                lvwDoingLog.Items.Item(i).SubItems(1).Text = txtNewDoing.Text
+                lvwDoingLog.Items.Item(i).SubItems(COLUMN_DOING).Text = txtNewDoing.Text
             Else
                 sql &= "Doing = @Doing, " & _
                         "Memo = @Memo "
                 cmd.Parameters.AddWithValue("@Doing", cmbDoing.Text)
-                lvwDoingLog.Items.Item(i).SubItems(1).Text = cmbDoing.Text
+                lvwDoingLog.Items.Item(i).SubItems(COLUMN_DOING).Text = cmbDoing.Text
             End If
             cmd.Parameters.AddWithValue("@Memo", txtMemo.Text)
-            lvwDoingLog.Items.Item(i).SubItems(2).Text = txtMemo.Text
+            lvwDoingLog.Items.Item(i).SubItems(COLUMN_MEMO).Text = txtMemo.Text
             sql &= "WHERE DateTime = '20" & lvwDoingLog.Items.Item(i).Text & "'"
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
@@ -419,9 +419,9 @@ E:
         If lvwDoingLog.SelectedIndices.Count > 0 Then
             mnuUpdate.Enabled = True
             mnuDelete.Enabled = True
-            cmbDoing.Text = lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(1).Text
-            tmpDoing = lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(1).Text
-            txtMemo.Text = lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(2).Text
+            cmbDoing.Text = lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(COLUMN_DOING).Text
+            tmpDoing = lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(COLUMN_DOING).Text
+            txtMemo.Text = lvwDoingLog.Items.Item(lvwDoingLog.SelectedIndices.Item(0)).SubItems(COLUMN_MEMO).Text
         Else
             mnuUpdate.Enabled = False
             mnuDelete.Enabled = False
